@@ -12,13 +12,18 @@ Module VersionCheck
     Public Sub ProductVersionCheck(ByVal pattern As String, ByVal appName As String, ByVal currentVersion As String, ByVal html As String)
         Dim newest As Version = Nothing
         For Each m As Match In Regex.Matches(html, pattern)
-            Dim found As New Version(m.Groups(1).Value.Trim())
+            Dim found As Version = ParseVersion(m.Groups(1).Value)
             If newest Is Nothing OrElse found > newest Then newest = found
         Next
 
-        If newest Is Nothing OrElse newest <= New Version(currentVersion) Then Exit Sub
+        If newest Is Nothing OrElse newest <= ParseVersion(currentVersion) Then Exit Sub
 
         MsgBox(appName & "の新しいバージョン " & newest.ToString() & " が公開されています" & vbCrLf & "現在のバージョン " & currentVersion, MsgBoxStyle.OKOnly + MsgBoxStyle.Information, appName)
     End Sub
+
+    ''' <summary>The numbers of a version such as 1.2.3+abc: what follows "+" is build metadata and has no order.</summary>
+    Private Function ParseVersion(ByVal text As String) As Version
+        Return New Version(text.Trim().Split("+"c)(0))
+    End Function
 
 End Module

@@ -159,6 +159,7 @@ Public Class frmMain
 
         txtOKcnt.Text = 0
         txtBADcnt.Text = 0
+        txtDupCnt.Text = 0
         BtnStart.Enabled = False
         BtnCancel.Enabled = True
         Me.Cursor = Cursors.WaitCursor

@@ -155,6 +155,7 @@ Public Class frmMainTests
         End Using
         Assert.Equal({"http://example.com/a", "https://example.com/b?c=d", "ftp://files.example.com/x"}, Items("lstOK"))
         Assert.Equal({"gopher://example.com/", "example.com"}, Items("lstBAD"))
+        Assert.Equal("0", Ctl(Of TextBox)("txtDupCnt").Text)
     End Sub
 
     <Fact>

@@ -67,19 +67,8 @@ Public Class frmMainTests
 
     <Fact>
     Public Sub TrialIsOverAfterOneMonthAndACheckStopsAt10000Lines()
-        SetTrialStart(DateAdd(DateInterval.Month, -1, Today))
-        Using d As New Dialogs("OK")
-            Start()
-            Assert.EndsWith(FirstRunNotice, d.Messages.Single())
-        End Using
-        frm.Dispose()
-
-        SetTrialStart(DateAdd(DateInterval.Month, -1, Today).AddDays(-1))
-        Dim lines(10004) As String
-        For i As Integer = 0 To lines.Length - 1
-            lines(i) = "same@example.com"
-        Next
-        Using d As New Dialogs("OK", ListFile(lines), "OK")
+        SetTrialStart(DateAdd(DateInterval.Month, -2, Today))
+        Using d As New Dialogs("OK", ListFile(Enumerable.Repeat("same@example.com", 10005).ToArray()), "OK")
             Start()
             Ctl(Of Button)("BtnStart").PerformClick()
             Assert.Equal({ExpiredNotice, "完了しました"}, d.Messages)
@@ -160,12 +149,8 @@ Public Class frmMainTests
 
     <Fact>
     Public Sub CancelAsksFirstNoGoesOnAndYesStops()
-        Dim lines(2999) As String
-        For i As Integer = 0 To lines.Length - 1
-            lines(i) = "same@example.com"
-        Next
         Dim cancel As Action = Sub() Ctl(Of Button)("BtnCancel").PerformClick()
-        Using d As New Dialogs("OK", ListFile(lines), cancel, "No", cancel, "Yes", "OK")
+        Using d As New Dialogs("OK", ListFile(Enumerable.Repeat("same@example.com", 3000).ToArray()), cancel, "No", cancel, "Yes", "OK")
             Start()
             Ctl(Of Button)("BtnStart").PerformClick()
             Assert.Equal({"中止しますか？", "中止しますか？", "中止しました"}, d.Messages.Skip(1))

@@ -106,8 +106,9 @@ Public Class frmMain
 
         '消去する文字列を配列化
         buf = txtDelStr.Text
-        ' Only one trailing separator is stripped, so Split gives no empty last item. For example,
-        ' "a,b," becomes {"a","b"}, and "a,b" followed by a line break becomes {"a","b"}.
+        ' Only one trailing separator is stripped. For example, "a,b," becomes {"a","b"}, and "a,b"
+        ' followed by a line break becomes {"a","b"}. Empty items left by other commas remove and
+        ' block nothing.
         If buf.EndsWith(vbCrLf) Then
             buf = Strings.Left(buf, Len(buf) - Len(vbCrLf))
         ElseIf buf.EndsWith(",") Then
@@ -182,7 +183,7 @@ Public Class frmMain
             If Trim(strTarget) <> "" Then
 
                 '後で置換に使う文字列を空白に置換する
-                If DelArray(0) <> Nothing Then
+                If DelArray(0) IsNot Nothing Then
                     For i = 0 To UBound(DelArray)
                         ' Deletion runs before the format check, so removing a string can turn a
                         ' malformed entry into a valid one.
@@ -205,11 +206,11 @@ Public Class frmMain
                 If repFlag Then
 
                     '無効リストのチェック
-                    If DenyArray(0) <> Nothing Then
+                    If DenyArray(0) IsNot Nothing Then
                         For i = 0 To UBound(DenyArray)
                             ' InStr compares binary here, so the match is case-sensitive. Blocked
                             ' words are only checked on entries that already pass the format test.
-                            If InStr(strTarget, DenyArray(i)) > 0 Then
+                            If DenyArray(i) <> "" AndAlso InStr(strTarget, DenyArray(i)) > 0 Then
                                 lstBAD.Items.Add(strTarget)
                                 txtBADcnt.Text = lstBAD.Items.Count
                                 IsMail = False

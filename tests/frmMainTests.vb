@@ -120,8 +120,8 @@ Public Class frmMainTests
                                       "saburo@spam.example.com", "taro@example.com", "shiro@example&#46;com", "go#ro_DEL_@example.com")
         Using d As New Dialogs("OK", list, "OK")
             Start()
-            Ctl(Of TextBox)("txtDelStr").Text = "_DEL_,#,"
-            Ctl(Of TextBox)("txtDenyStr").Text = "spam" & vbCrLf
+            Ctl(Of TextBox)("txtDelStr").Text = ",_DEL_,#,"
+            Ctl(Of TextBox)("txtDenyStr").Text = ",spam,," & vbCrLf
             Ctl(Of Button)("BtnStart").PerformClick()
             Assert.Equal("完了しました", d.Messages.Last())
         End Using

@@ -406,6 +406,7 @@ Public Class frmMain
         Dim sjisEnc As Encoding = Encoding.GetEncoding("Shift_JIS")
 
         Dim form As New frmMain
+        Dim HttpWResp As WebResponse = Nothing
 
         Try
             Dim HttpWReq As HttpWebRequest = CType(WebRequest.Create("http://updates.example/version/ProductVersion.htm"), System.Net.HttpWebRequest)
@@ -413,7 +414,7 @@ Public Class frmMain
             ' so loading the form continues.
             HttpWReq.Timeout = 2000
 
-            Dim HttpWResp As WebResponse = HttpWReq.GetResponse()
+            HttpWResp = HttpWReq.GetResponse()
             Dim resStream As Stream = HttpWResp.GetResponseStream()
 
             'このとき、まだデータは取得されません
@@ -433,6 +434,9 @@ Public Class frmMain
 
             VersionCheck.ProductVersionCheck("(?i)<AC\s?(.*?)>", "アドレスチェッカー.ロボ", Ver, html)
         Catch
+        Finally
+            ' Closing the response also closes its stream when reading it fails.
+            If HttpWResp IsNot Nothing Then HttpWResp.Close()
         End Try
 
     End Sub

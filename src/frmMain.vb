@@ -100,7 +100,7 @@ Public Class frmMain
 
         Dim strTarget As String
 
-        Dim maxValue
+        Dim lineArray
         Dim IsMail As Boolean
 
 
@@ -148,12 +148,12 @@ Public Class frmMain
         lblInputFile.Text = saveDir
 
         'データを改行で分割
-        maxValue = Split(buf, vbCrLf)
+        lineArray = Split(buf, vbCrLf)
         ProgBar.Minimum = 0
         ' The bar runs on indexes, so 3 lines give UBound 2 and values 0 to 2.
-        ProgBar.Maximum = UBound(maxValue)
+        ProgBar.Maximum = UBound(lineArray)
         ' This count includes blank lines, such as the empty piece after a final line break.
-        txtReadCnt.Text = UBound(maxValue) + 1
+        txtReadCnt.Text = UBound(lineArray) + 1
         entCancel = False
 
         Dim dupCount As Long = 0
@@ -165,7 +165,7 @@ Public Class frmMain
         BtnCancel.Enabled = True
         Me.Cursor = Cursors.WaitCursor
 
-        Dim maxCount As Long = UBound(maxValue)
+        Dim maxCount As Long = UBound(lineArray)
         If mChecker.AppLimit Then
             ' Index 9999 is the 10000th line, so this cap matches the 10000-entry limit in the
             ' expiry message.
@@ -177,7 +177,7 @@ Public Class frmMain
         For cnt = 0 To maxCount
             '文字列を代入, 前後の空白を削除
             ProgBar.Value = cnt
-            strTarget = AddressReplace(maxValue(cnt))
+            strTarget = AddressReplace(lineArray(cnt))
 
             '空行は除く
             If Trim(strTarget) <> "" Then

@@ -396,8 +396,8 @@ Public Class frmMain
 
     Private Sub MenuItem14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem14.Click
 
-        Dim proc As String = System.IO.Path.GetDirectoryName(Assembly.GetExecutingAssembly.Location) & "\ACR_Help\AC_help.html"
-        Process.Start(proc)
+        Dim helpFile As String = System.IO.Path.GetDirectoryName(Assembly.GetExecutingAssembly.Location) & "\ACR_Help\AC_help.html"
+        Process.Start(helpFile)
     End Sub
 
     Public Sub CheckerVerCheck(ByVal Ver As String)
@@ -419,16 +419,16 @@ Public Class frmMain
 
             'このとき、まだデータは取得されません
             'レスポンスストリームから読み取らないといけません
-            Dim win As StreamReader = New StreamReader(resStream, sjisEnc)
+            Dim reader As StreamReader = New StreamReader(resStream, sjisEnc)
 
             'ついにデータを取得
-            html = win.ReadToEnd()
+            html = reader.ReadToEnd()
 
             'ストリームをcloseする
-            win.Close()
+            reader.Close()
             resStream.Close()
 
-            win = Nothing
+            reader = Nothing
             resStream = Nothing
 
 

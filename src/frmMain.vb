@@ -405,7 +405,6 @@ Public Class frmMain
         ' The version page is decoded as Shift_JIS.
         Dim sjisEnc As Encoding = Encoding.GetEncoding("Shift_JIS")
 
-        Dim form As New frmMain
         Dim HttpWResp As WebResponse = Nothing
 
         Try
